@@ -101,40 +101,50 @@ Public Class Script
         Return Me
     End Function
 
-    ''' <summary>Starts the program through mFrmSK5031.Main and plays the steps; a step not reached in 30 s fails.</summary>
+    ''' <summary>
+    ''' Starts the program through mFrmSK5031.Main and plays the steps. An action is posted, so that a
+    ''' modal form it opens leaves the timer free to play the next step in it. A step not reached in
+    ''' 30 s, or an action that fails, stops the program with StopApp from the next tick.
+    ''' </summary>
     Public Sub Run()
         Dim i As Integer = 0
-        Dim blnStop As Boolean
+        Dim blnStop, blnPending As Boolean
         Dim t0 As Date = Now
+        Dim poster As New Control
+        poster.CreateControl()
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
-                                 If blnStop Then Exit Sub
-                                 If i >= mSteps.Count Then
-                                     ' Every form closed: under Mono the loop of a main form closed from
-                                     ' its Shown waits for a quit that never comes.
-                                     If Application.OpenForms.Count > 0 Then Exit Sub
+                                 If Environment.GetEnvironmentVariable("SK5031_TEST_DEBUG") <> "" Then Console.Error.WriteLine(i & ": " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & "/" & f.Text & "/" & f.Visible)))
+                                 ' Every form closed: under Mono the loop of a main form closed from its Shown
+                                 ' waits for a quit that never comes.
+                                 If i >= mSteps.Count AndAlso Not blnPending AndAlso Application.OpenForms.Count = 0 Then blnStop = True
+                                 If blnStop Then Throw New StopApp
+                                 If blnPending OrElse i >= mSteps.Count Then Exit Sub
+                                 If mSteps(i).Key.Invoke() Then
+                                     Dim act As Action = mSteps(i).Value
+                                     i += 1
+                                     t0 = Now
+                                     blnPending = True
+                                     poster.BeginInvoke(New MethodInvoker(Sub()
+                                                                              blnPending = False
+                                                                              Try
+                                                                                  act.Invoke()
+                                                                              Catch ex As Exception
+                                                                                  If Not TypeOf ex Is StopApp Then Log("error") = ex.ToString
+                                                                                  blnStop = True
+                                                                              End Try
+                                                                          End Sub))
+                                 ElseIf (Now - t0).TotalSeconds > 30 Then
+                                     Log("error") = "step " & i & " not reached"
                                      blnStop = True
-                                     Throw New StopApp
                                  End If
-                                 Try
-                                     If mSteps(i).Key.Invoke() Then
-                                         i += 1
-                                         t0 = Now
-                                         mSteps(i - 1).Value.Invoke()
-                                     ElseIf (Now - t0).TotalSeconds > 30 Then
-                                         Throw New Exception("step " & i & " not reached")
-                                     End If
-                                 Catch ex As Exception
-                                     If Not TypeOf ex Is StopApp Then Log("error") = ex.ToString
-                                     blnStop = True
-                                     Throw New StopApp
-                                 End Try
                              End Sub
         tmr.Start()
         Try
             mFrmSK5031.Main()
         Catch ex As Exception When blnStop
         End Try
+        tmr.Stop()
         If i < mSteps.Count AndAlso Not Log.ContainsKey("error") Then Log("error") = "the program ended at step " & i
         AppDomain.CurrentDomain.SetData("log", Log)
     End Sub
@@ -163,6 +173,36 @@ Public Class Script
         box.Text = text
         box.FindForm().SelectNextControl(box, True, True, True, True)
     End Sub
+
+    ''' <summary>Conditions of an inquiry on the range dialog, then F12.</summary>
+    Public Shared Sub Inquiry(ByVal brand As String, ByVal style As String, ByVal dateFrom As String, ByVal dateTo As String)
+        With gFrmプリント範囲
+            Enter(.txt日付From, dateFrom)
+            Enter(.txt日付To, dateTo)
+            Enter(.txtメーカーFrom, brand)
+            Enter(.txt品番From, style)
+            Key(gFrmプリント範囲, Keys.F12)
+        End With
+    End Sub
+
+    ''' <summary>The history rows: date, type, store, other party, the four quantities and the stock.</summary>
+    Public Shared Function Rows() As String
+        Return String.Join(";", gdtbMain.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", {r("DATE"), r("KUBNNm"), r("TENPO"), r("SUB"),
+            CInt(r("S_KOSU")), CInt(r("I_KOSU")), CInt(r("U_KOSU")), CInt(r("R_KOSU")), CInt(r("Z_KOSU"))})))
+    End Function
+
+    ''' <summary>Answers the save-file dialog on top with name, or cancels it when name is Nothing.</summary>
+    Public Shared Sub SaveAs(ByVal name As String)
+        Dim f As Form = Top()
+        Dim dlg As Object = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+        Dim fld = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg)
+        If name IsNot Nothing Then CType(fld("fileNameComboBox"), ComboBox).Text = name
+        CType(fld(If(name Is Nothing, "cancelButton", "openSaveButton")), Button).PerformClick()
+    End Sub
+
+    Public Shared Function IsFileDialog() As Boolean
+        Return Top() IsNot Nothing AndAlso Top().GetType().Name = "DialogForm"
+    End Function
 
     ''' <summary>The text of the message box on top, or Nothing.</summary>
     Public Shared Function MsgText() As String
