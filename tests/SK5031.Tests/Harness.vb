@@ -174,6 +174,16 @@ Public Class Script
         box.FindForm().SelectNextControl(box, True, True, True, True)
     End Sub
 
+    ''' <summary>The control named name on form f.</summary>
+    Public Shared Function Ctl(ByVal f As Form, ByVal name As String) As Control
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    ''' <summary>The rows of the history screen's grid.</summary>
+    Public Shared Function Grid() As List(Of DataGridViewRow)
+        Return CType(Ctl(gFrm履歴表示, "dgvRireki"), DataGridView).Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToList()
+    End Function
+
     ''' <summary>Conditions of an inquiry on the range dialog, then F12.</summary>
     Public Shared Sub Inquiry(ByVal brand As String, ByVal style As String, ByVal dateFrom As String, ByVal dateTo As String)
         With gFrmプリント範囲
