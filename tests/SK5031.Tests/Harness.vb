@@ -104,7 +104,8 @@ Public Class Script
     ''' <summary>
     ''' Starts the program through mFrmSK5031.Main and plays the steps. An action is posted, so that a
     ''' modal form it opens leaves the timer free to play the next step in it. A step not reached in
-    ''' 30 s, or an action that fails, stops the program with StopApp from the next tick.
+    ''' 30 s, or an action that fails, stops the program: each tick then throws StopApp (from a fresh
+    ''' timer, as a tick that throws stays busy) until it leaves Main.
     ''' </summary>
     Public Sub Run()
         Dim i As Integer = 0
@@ -112,34 +113,44 @@ Public Class Script
         Dim t0 As Date = Now
         Dim poster As New Control
         poster.CreateControl()
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 If Environment.GetEnvironmentVariable("SK5031_TEST_DEBUG") <> "" Then Console.Error.WriteLine(i & ": " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & "/" & f.Text & "/" & f.Visible)))
-                                 ' Every form closed: under Mono the loop of a main form closed from its Shown
-                                 ' waits for a quit that never comes.
-                                 If i >= mSteps.Count AndAlso Not blnPending AndAlso Application.OpenForms.Count = 0 Then blnStop = True
-                                 If blnStop Then Throw New StopApp
-                                 If blnPending OrElse i >= mSteps.Count Then Exit Sub
-                                 If mSteps(i).Key.Invoke() Then
-                                     Dim act As Action = mSteps(i).Value
-                                     i += 1
-                                     t0 = Now
-                                     blnPending = True
-                                     poster.BeginInvoke(New MethodInvoker(Sub()
-                                                                              blnPending = False
-                                                                              Try
-                                                                                  act.Invoke()
-                                                                              Catch ex As Exception
-                                                                                  If Not TypeOf ex Is StopApp Then Log("error") = ex.ToString
-                                                                                  blnStop = True
-                                                                              End Try
-                                                                          End Sub))
-                                 ElseIf (Now - t0).TotalSeconds > 30 Then
-                                     Log("error") = "step " & i & " not reached"
-                                     blnStop = True
-                                 End If
-                             End Sub
-        tmr.Start()
+        Dim tmr As Timer = Nothing
+        Dim tick As EventHandler = Nothing
+        Dim restart As Action = Sub()
+                                    If tmr IsNot Nothing Then tmr.Stop()
+                                    tmr = New Timer With {.Interval = 100}
+                                    AddHandler tmr.Tick, tick
+                                    tmr.Start()
+                                End Sub
+        tick = Sub()
+                   If Environment.GetEnvironmentVariable("SK5031_TEST_DEBUG") <> "" Then Console.Error.WriteLine(i & ": " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & "/" & f.Text & "/" & f.Visible)))
+                   ' Every form closed: under Mono the loop of a main form closed from its Shown
+                   ' waits for a quit that never comes.
+                   If i >= mSteps.Count AndAlso Not blnPending AndAlso Application.OpenForms.Count = 0 Then blnStop = True
+                   If blnStop Then
+                       restart()
+                       Throw New StopApp
+                   End If
+                   If blnPending OrElse i >= mSteps.Count Then Exit Sub
+                   If mSteps(i).Key.Invoke() Then
+                       Dim act As Action = mSteps(i).Value
+                       i += 1
+                       t0 = Now
+                       blnPending = True
+                       poster.BeginInvoke(New MethodInvoker(Sub()
+                                                                blnPending = False
+                                                                Try
+                                                                    act.Invoke()
+                                                                Catch ex As Exception
+                                                                    If Not blnStop AndAlso Not TypeOf ex Is StopApp Then Log("error") = ex.ToString
+                                                                    blnStop = True
+                                                                End Try
+                                                            End Sub))
+                   ElseIf (Now - t0).TotalSeconds > 30 Then
+                       Log("error") = "step " & i & " not reached"
+                       blnStop = True
+                   End If
+               End Sub
+        restart()
         Try
             mFrmSK5031.Main()
         Catch ex As Exception When blnStop
@@ -178,6 +189,17 @@ Public Class Script
     Public Shared Function Ctl(ByVal f As Form, ByVal name As String) As Control
         Return f.Controls.Find(name, True)(0)
     End Function
+
+    ''' <summary>The function-key panel of form f.</summary>
+    Public Shared Function Panel(ByVal f As Form) As cntFkeyPanel86.cntFkeyPanel86
+        Return Ctl(f, "CntFP")
+    End Function
+
+    ''' <summary>Adds each message shown on the panel's message line to msgs.</summary>
+    Public Shared Sub Messages(ByVal fp As cntFkeyPanel86.cntFkeyPanel86, ByVal msgs As List(Of String))
+        Dim lbl As Label = fp.Controls.OfType(Of Label).First()
+        AddHandler lbl.TextChanged, Sub() If lbl.Text <> "" Then msgs.Add(lbl.Text)
+    End Sub
 
     ''' <summary>The rows of the history screen's grid.</summary>
     Public Shared Function Grid() As List(Of DataGridViewRow)
