@@ -14,4 +14,13 @@ export PATH="$PATH:$(ls -d /usr/lib/postgresql/*/bin 2>/dev/null | tail -n 1)"
 trap stop EXIT
 bash stubs/pg.sh "$pgdir" "$SK5031_TEST_PG_PORT"
 cd "$out"
-MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe SK5031.Tests.dll -parallel none "$@"
+log=$(mktemp)
+set +e
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe SK5031.Tests.dll -parallel none "$@" 2>&1 | tee "$log"
+rc=${PIPESTATUS[0]}
+set -e
+# the plain closing line: N passed, N failed
+sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "$log" |
+  awk '{print $1-$2-$3-$4 " passed, " $2+$3 " failed, " $4 " skipped"}'
+rm -f "$log"
+exit $rc
