@@ -3,15 +3,25 @@
 Imports Npgsql
 
 Namespace cls共通処理
+    ''' <summary>An entry of the supplier, brand and season pickers.</summary>
+    Public Structure udtSEL
+        Public intCd As Integer
+        Public blnSEL As Boolean
+    End Structure
+
     Public MustInherit Class Frm選択Base
         Inherits Form
         Public mcnnMate As NpgsqlConnection
         Public mintKAISYA As Integer
-        Protected ReadOnly mList As New CheckedListBox With {.Dock = DockStyle.Fill, .CheckOnClick = True}
-        Private ReadOnly mCodes As New List(Of Integer)
+        Private ReadOnly mList As New CheckedListBox With {.Dock = DockStyle.Fill, .CheckOnClick = True}
+        Private ReadOnly mSQL As String
+        ''' <summary>The codes of the master and, after F12, which are ticked.</summary>
+        Protected ReadOnly mCd As New List(Of Integer)
+        Protected ReadOnly mSel As New List(Of Boolean)
 
-        Public Sub New(ByVal title As String)
+        Public Sub New(ByVal title As String, ByVal sql As String)
             Text = title
+            mSQL = sql
             ClientSize = New Size(320, 420)
             StartPosition = FormStartPosition.CenterScreen
             ShowInTaskbar = False
@@ -22,23 +32,24 @@ Namespace cls共通処理
             Controls.Add(ok)
         End Sub
 
-        ''' <summary>Code and name of every entry of the master.</summary>
-        Protected MustOverride Function fncSQL() As String
-        ''' <summary>Keeps entry i: its code and whether it is ticked; n is the entry count.</summary>
-        Protected MustOverride Sub subSet(ByVal n As Integer, ByVal i As Integer, ByVal intCd As Integer, ByVal blnSel As Boolean)
-        Protected MustOverride Function fncSel(ByVal i As Integer) As Boolean
+        ''' <summary>How many entries the ticks were kept for (0 before the first F12).</summary>
+        Protected ReadOnly Property mintMax As Integer
+            Get
+                Return mSel.Count
+            End Get
+        End Property
 
         Private Sub Frm選択Base_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-            If mCodes.Count > 0 Then Exit Sub
-            For Each r As DataRow In DB.Query(mcnnMate, fncSQL(), mintKAISYA).Rows
-                mCodes.Add(r(0))
+            If mCd.Count > 0 Then Exit Sub
+            For Each r As DataRow In DB.Query(mcnnMate, mSQL, mintKAISYA).Rows
+                mCd.Add(r(0))
                 mList.Items.Add(Format(r(0), "#0") & " " & r(1))
             Next
         End Sub
 
         Private Sub Frm選択Base_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
-            For i As Integer = 0 To mCodes.Count - 1
-                mList.SetItemChecked(i, fncSel(i))
+            For i As Integer = 0 To mCd.Count - 1
+                mList.SetItemChecked(i, i < mSel.Count AndAlso mSel(i))
             Next
         End Sub
 
@@ -48,11 +59,16 @@ Namespace cls共通処理
         End Sub
 
         Private Sub subOK()
-            For i As Integer = 0 To mCodes.Count - 1
-                subSet(mCodes.Count, i, mCodes(i), mList.GetItemChecked(i))
+            mSel.Clear()
+            For i As Integer = 0 To mCd.Count - 1
+                mSel.Add(mList.GetItemChecked(i))
             Next
             Close()
         End Sub
+
+        Protected Function fncSET() As udtSEL()
+            Return Enumerable.Range(0, mSel.Count).Select(Function(i) New udtSEL With {.intCd = mCd(i), .blnSEL = mSel(i)}).ToArray()
+        End Function
     End Class
 End Namespace
 
@@ -64,23 +80,19 @@ Namespace Frm店舗選択
 
     Public Class Frm店舗選択
         Inherits cls共通処理.Frm選択Base
-        Public mintTenpo_Max As Integer
-        Public mudtTENPO_SET(-1) As udtTENPO_SET
         Public Sub New()
-            MyBase.New("店舗選択")
+            MyBase.New("店舗選択", "SELECT cd, nm FROM m_tenpo WHERE kaisya = @p0 ORDER BY cd")
         End Sub
-        Protected Overrides Function fncSQL() As String
-            Return "SELECT cd, nm FROM m_tenpo WHERE kaisya = @p0 ORDER BY cd"
-        End Function
-        Protected Overrides Function fncSel(ByVal i As Integer) As Boolean
-            Return i < mintTenpo_Max AndAlso mudtTENPO_SET(i).blnTSEL
-        End Function
-        Protected Overrides Sub subSet(ByVal n As Integer, ByVal i As Integer, ByVal intCd As Integer, ByVal blnSel As Boolean)
-            mintTenpo_Max = n
-            ReDim Preserve mudtTENPO_SET(n - 1)
-            mudtTENPO_SET(i).intCd = intCd
-            mudtTENPO_SET(i).blnTSEL = blnSel
-        End Sub
+        Public ReadOnly Property mintTenpo_Max As Integer
+            Get
+                Return mintMax
+            End Get
+        End Property
+        Public ReadOnly Property mudtTENPO_SET As udtTENPO_SET()
+            Get
+                Return fncSET().Select(Function(u) New udtTENPO_SET With {.intCd = u.intCd, .blnTSEL = u.blnSEL}).ToArray()
+            End Get
+        End Property
     End Class
 End Namespace
 
@@ -92,58 +104,27 @@ Namespace Frm部門選択
 
     Public Class Frm部門選択
         Inherits cls共通処理.Frm選択Base
-        Public mintBumon_Max As Integer
-        Public mudtBUMON_SET(-1) As udtBUMON_SET
         Public Sub New()
-            MyBase.New("部門選択")
+            MyBase.New("部門選択", "SELECT cd, nm FROM m_bumon WHERE kaisya = @p0 ORDER BY cd")
         End Sub
-        Protected Overrides Function fncSQL() As String
-            Return "SELECT cd, nm FROM m_bumon WHERE kaisya = @p0 ORDER BY cd"
-        End Function
-        Protected Overrides Function fncSel(ByVal i As Integer) As Boolean
-            Return i < mintBumon_Max AndAlso mudtBUMON_SET(i).blnBSEL
-        End Function
-        Protected Overrides Sub subSet(ByVal n As Integer, ByVal i As Integer, ByVal intCd As Integer, ByVal blnSel As Boolean)
-            mintBumon_Max = n
-            ReDim Preserve mudtBUMON_SET(n - 1)
-            mudtBUMON_SET(i).intCd = intCd
-            mudtBUMON_SET(i).blnBSEL = blnSel
-        End Sub
-    End Class
-End Namespace
-
-Namespace cls共通処理
-    ''' <summary>An entry of the supplier, brand and season pickers.</summary>
-    Public Structure udtSEL
-        Public intCd As Integer
-        Public blnSEL As Boolean
-    End Structure
-
-    ''' <summary>A picker whose entries are udtSEL rows.</summary>
-    Public MustInherit Class Frm選択SEL
-        Inherits Frm選択Base
-        Protected mudtSET(-1) As udtSEL
-        Protected mintMax As Integer
-        Public Sub New(ByVal title As String)
-            MyBase.New(title)
-        End Sub
-        Protected Overrides Function fncSel(ByVal i As Integer) As Boolean
-            Return i < mintMax AndAlso mudtSET(i).blnSEL
-        End Function
-        Protected Overrides Sub subSet(ByVal n As Integer, ByVal i As Integer, ByVal intCd As Integer, ByVal blnSel As Boolean)
-            mintMax = n
-            ReDim Preserve mudtSET(n - 1)
-            mudtSET(i).intCd = intCd
-            mudtSET(i).blnSEL = blnSel
-        End Sub
+        Public ReadOnly Property mintBumon_Max As Integer
+            Get
+                Return mintMax
+            End Get
+        End Property
+        Public ReadOnly Property mudtBUMON_SET As udtBUMON_SET()
+            Get
+                Return fncSET().Select(Function(u) New udtBUMON_SET With {.intCd = u.intCd, .blnBSEL = u.blnSEL}).ToArray()
+            End Get
+        End Property
     End Class
 End Namespace
 
 Namespace Frm仕入先選択
     Public Class Frm仕入先選択
-        Inherits cls共通処理.Frm選択SEL
+        Inherits cls共通処理.Frm選択Base
         Public Sub New()
-            MyBase.New("仕入先選択")
+            MyBase.New("仕入先選択", "SELECT cd, nm FROM m_siire WHERE kaisya = @p0 ORDER BY cd")
         End Sub
         Public ReadOnly Property mintSiire_Max As Integer
             Get
@@ -152,20 +133,17 @@ Namespace Frm仕入先選択
         End Property
         Public ReadOnly Property mudtSiire_SET As cls共通処理.udtSEL()
             Get
-                Return mudtSET
+                Return fncSET()
             End Get
         End Property
-        Protected Overrides Function fncSQL() As String
-            Return "SELECT cd, nm FROM m_siire WHERE kaisya = @p0 ORDER BY cd"
-        End Function
     End Class
 End Namespace
 
 Namespace Frmメーカー選択
     Public Class Frmメーカー選択
-        Inherits cls共通処理.Frm選択SEL
+        Inherits cls共通処理.Frm選択Base
         Public Sub New()
-            MyBase.New("ブランド選択")
+            MyBase.New("ブランド選択", "SELECT cd, nm FROM m_maker WHERE kaisya = @p0 ORDER BY cd")
         End Sub
         Public ReadOnly Property mintmaker_Max As Integer
             Get
@@ -174,20 +152,17 @@ Namespace Frmメーカー選択
         End Property
         Public ReadOnly Property mudtmaker_SET As cls共通処理.udtSEL()
             Get
-                Return mudtSET
+                Return fncSET()
             End Get
         End Property
-        Protected Overrides Function fncSQL() As String
-            Return "SELECT cd, nm FROM m_maker WHERE kaisya = @p0 ORDER BY cd"
-        End Function
     End Class
 End Namespace
 
 Namespace Frm季節選択
     Public Class Frm季節選択
-        Inherits cls共通処理.Frm選択SEL
+        Inherits cls共通処理.Frm選択Base
         Public Sub New()
-            MyBase.New("シーズン選択")
+            MyBase.New("シーズン選択", "SELECT sub, nm FROM m_sname WHERE kaisya = @p0 AND main = 3 ORDER BY sub")
         End Sub
         Public ReadOnly Property mintKisetu_Max As Integer
             Get
@@ -196,11 +171,8 @@ Namespace Frm季節選択
         End Property
         Public ReadOnly Property mudtKISETU_SET As cls共通処理.udtSEL()
             Get
-                Return mudtSET
+                Return fncSET()
             End Get
         End Property
-        Protected Overrides Function fncSQL() As String
-            Return "SELECT sub, nm FROM m_sname WHERE kaisya = @p0 AND main = 3 ORDER BY sub"
-        End Function
     End Class
 End Namespace
