@@ -6,7 +6,8 @@ cd "$(dirname "$0")/.."
 bash stubs/install.sh
 dotnet build tests/SK5031.Tests/SK5031.Tests.vbproj -v q -nologo
 out=tests/SK5031.Tests/bin/Debug/net48
-cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.* "$out/"
+pkgs=$(dotnet nuget locals global-packages -l | sed "s/^global-packages: *//")
+cp "$pkgs"/xunit.runner.console/2.9.3/tools/net472/xunit.* "$out/"
 export SK5031_TEST_PG_PORT=${SK5031_TEST_PG_PORT:-54329}
 pgdir=$(mktemp -d /tmp/sk5031-test-pg.XXXXXX)
 stop() { if [ "$(id -u)" = 0 ]; then su postgres -s /bin/bash -c "pg_ctl -D '$pgdir' -m fast stop" >/dev/null 2>&1; else pg_ctl -D "$pgdir" -m fast stop >/dev/null 2>&1; fi; rm -rf "$pgdir"; }
