@@ -2,8 +2,6 @@
 ' a layout read from the embedded rpx, the DataInitialize / FetchData / Format cycle, sections
 ' stacked onto pages drawn with System.Drawing, a preview control, PDF export (PDFsharp) and a
 ' print that writes the pages into a spool folder, since this machine has no printer.
-Imports System.Drawing.Imaging
-Imports System.IO
 
 Namespace DataDynamics.ActiveReports
 

@@ -1,8 +1,6 @@
 ' Stand-in for the vendor's range dialog Frmプリント範囲: lays itself out from the screen definition
 ' the host hands it (condition rows, check and radio groups), checks each entry when it is left,
 ' and hands the function keys and the entry events to the host.
-Imports Npgsql
-Imports cls共通処理
 
 Namespace Frmプリント範囲
     ''' <summary>

@@ -1,6 +1,5 @@
 ' Stand-ins for the vendor's free-selection pickers Frm店舗選択, Frm部門選択, Frm仕入先選択, Frmメーカー選択
 ' and Frm季節選択: a checked list of a master's codes and names; F12 (確定) keeps the ticks.
-Imports Npgsql
 
 Namespace cls共通処理
     ''' <summary>An entry of the supplier, brand and season pickers.</summary>

@@ -1,8 +1,6 @@
 ' Stand-ins for the vendor's aggregation forms Frm集計明細 (opening stock, stocktake differences)
 ' and Frmモニター明細 (movement details): modal forms that show progress while their query runs and
 ' close with the result; closing one before the end sets gblnCancel.
-Imports Npgsql
-Imports cls共通処理
 
 Namespace cls共通処理
     ''' <summary>What both aggregation forms share: condition slots, the WHERE they make, the run and the cancel.</summary>

@@ -1,7 +1,6 @@
 ' Stand-ins for the vendor's master classes (clsTENPO, clsSIIRE, clsBUMON, clsTANTO, clsMAKER,
 ' clsHINBAN, clsSYOHN, clsSNAME, clsSYSTM, clsMs_Get): lookups on the master tables of the
 ' database, with the members the program calls.
-Imports Npgsql
 
 ''' <summary>What every master class holds: the shared connection and the common object.</summary>
 Public MustInherit Class clsMaster

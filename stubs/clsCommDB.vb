@@ -1,7 +1,6 @@
 ' Stand-in for the vendor's shared library clsCommDB: the initial settings file (INI\初期設定.xml,
 ' Shift_JIS), the database connection (PostgreSQL in place of the Oracle server), the server's
 ' clock, the message table and the save-file dialog used for exports.
-Imports Npgsql
 
 Namespace clsCommDB
 

@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Reflection
 
 ''' <summary>Thrown inside the program's domain to stop it where it stands (also before an End).</summary>
 <Serializable>

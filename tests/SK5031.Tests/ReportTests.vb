@@ -1,4 +1,3 @@
-Imports System.IO
 
 ''' <summary>Jobs 4 to 6 on the history screen: F5 preview, F6 print, F7 PDF (and its cancel).</summary>
 Public Class ReportTests

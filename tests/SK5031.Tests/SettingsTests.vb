@@ -1,4 +1,3 @@
-Imports System.Text.RegularExpressions
 
 ''' <summary>Jobs 10 and 12: Shift+F5 設定 and the free selection of stores.</summary>
 Public Class SettingsTests

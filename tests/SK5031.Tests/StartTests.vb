@@ -1,4 +1,3 @@
-Imports System.IO
 
 ''' <summary>Job 1: the start (settings, DB, caches, screen definition, range dialog) and its error path.</summary>
 Public Class StartTests
