@@ -55,7 +55,6 @@ Namespace Frmプリント範囲
         Private ReadOnly mNm(2 * C_ROWS) As Label
         Private ReadOnly mLbl(C_ROWS) As Label
         Private ReadOnly mErr(2 * C_ROWS) As Boolean
-        Private mblnLaidOut As Boolean
 
         Public Sub New()
             KeyPreview = True
@@ -99,8 +98,7 @@ Namespace Frmプリント範囲
 
         Private Sub Frmプリント範囲_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
             glngIni担当者 = Val(gobjCommDB.Xml初期設定.Xml担当者)
-            If Not mblnLaidOut Then subLayout()
-            mblnLaidOut = True
+            subLayout()
             subInit()
         End Sub
 
@@ -111,7 +109,6 @@ Namespace Frmプリント範囲
         ''' </summary>
         Private Sub Frmプリント範囲_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
             Dim host As Form = Application.OpenForms(0)
-            If host Is Me Then Exit Sub
             host.BeginInvoke(New MethodInvoker(Sub()
                                                    host.Enabled = True
                                                    host.Close()
@@ -161,7 +158,7 @@ Namespace Frmプリント範囲
         End Sub
 
         Private Sub subGroup(ByVal arr() As udtチェック項目Data, ByVal g As Integer, ByVal blnRadio As Boolean)
-            If arr Is Nothing OrElse g > UBound(arr) OrElse arr(g).mintFlag <> 1 Then Exit Sub
+            If arr(g).mintFlag <> 1 Then Exit Sub
             Dim gb As New GroupBox With {.Text = Trim(arr(g).mstrGbxNm), .Location = New Point(arr(g).mintLocationX, arr(g).mintLocationY), .Size = New Size(arr(g).mintSizeWidth, arr(g).mintSizeHeight)}
             For k As Integer = 1 To 8
                 Dim o() As Object = arr(g).Opt(k)

@@ -8,9 +8,10 @@ Public Class DialogTests
 
     <Fact>
     Public Sub DefinitionWithColourAndSizeShownLaysThemOut()
-        Harness.Definition(Function(d) Regex.Replace(d, "((カラー|サイズ)\*:[^,]*,)0000", "${1}0001"))
+        Harness.Definition(Function(d) Regex.Replace(d, "((カラー|サイズ)\*:[^,]*,)0000", "${1}0001").Replace("Dummy,0,集計単位", "Dummy,1,集計単位"))
         Dim log = Harness.Run(AddressOf LayoutScenario)
         Assert.Equal("True 220,425 True|True 220,475 True|False", log("layout"))
+        Assert.Equal("集計単位 220,480: アイテム別 True, ブランド別 False", log("radio"))
     End Sub
 
     Private Shared Sub LayoutScenario()
@@ -20,6 +21,9 @@ Public Class DialogTests
                    With gFrmプリント範囲
                        Dim box = Function(t As TextBox, toBox As TextBox) t.Visible & " " & t.Left & "," & t.Top & " " & toBox.Visible
                        Script.Log("layout") = box(.txtカラーFrom, .txtカラーTo) & "|" & box(.txtサイズFrom, .txtサイズTo) & "|" & .txt得意先From.Visible
+                       Dim gb = .Controls.OfType(Of GroupBox).Single()
+                       Script.Log("radio") = gb.Text & " " & gb.Left & "," & gb.Top & ": " &
+                           String.Join(", ", gb.Controls.OfType(Of RadioButton).Select(Function(r) r.Text & " " & r.Checked))
                    End With
                    Script.Key(gFrmプリント範囲, Keys.F1)
                End Sub)
