@@ -7,28 +7,15 @@
 ''' (1), prints it (2) or exports it as PDF to gobjCommDB.mstrCSV_Write_File_Name (3).
 ''' </summary>
 Public Class mFrmRptPrint
-    Inherits System.Windows.Forms.Form
 
     Private mRpt As RptSK5031_Out
 
-    Public Sub New()
-        Me.Text = gstrPGMID & "プレビュー"
-        Me.ClientSize = New System.Drawing.Size(1000, 700)
-        Me.StartPosition = FormStartPosition.CenterScreen
-        Me.ShowInTaskbar = False
-    End Sub
-
     Private Sub mFrmRptPrint_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Text = gstrPGMID & "プレビュー"
         mRpt = New RptSK5031_Out
         mRpt.Run()
         If gintPrintType = 1 Then
-            Dim vwr As New DataDynamics.ActiveReports.Viewer.Viewer With {.Dock = DockStyle.Fill}
-            vwr.Document = mRpt.Document
-            Me.Controls.Add(vwr)
-            Dim btn As New Button With {.Text = "F1 閉じる", .Dock = DockStyle.Top, .Height = 30}
-            AddHandler btn.Click, Sub() Me.Close()
-            Me.Controls.Add(btn)
-            Me.KeyPreview = True
+            Viewer1.Document = mRpt.Document
         End If
     End Sub
 
@@ -36,10 +23,15 @@ Public Class mFrmRptPrint
         If e.KeyCode = Keys.F1 OrElse e.KeyCode = Keys.Escape Then Me.Close()
     End Sub
 
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+
     Private Sub mFrmRptPrint_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Select Case gintPrintType
-            Case 2  '即印字
-                mRpt.Document.Print(If(gstrPrinterNm.Trim = "", "既定のプリンター", gstrPrinterNm.Trim))
+            Case 2  '即印字　画面定義のプリンター、無ければ初期設定のプリンター
+                mRpt.Document.Printer.PrinterName = If(gstrPrinterNm.Trim <> "", gstrPrinterNm.Trim, gstrIniプリンター)
+                mRpt.Document.Print(False, False)
                 Me.Close()
             Case 3  'ＰＤＦ
                 Dim pdf As New DataDynamics.ActiveReports.Export.Pdf.PdfExport

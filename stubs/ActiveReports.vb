@@ -262,14 +262,23 @@ Namespace DataDynamics.ActiveReports.Document
         End Function
     End Class
 
+    ''' <summary>The printer a document prints on; a blank name is the default printer.</summary>
+    Public Class Printer
+        Public PrinterName As String = ""
+    End Class
+
     Public Class Document
         Public ReadOnly Pages As New List(Of Page)
+        Public ReadOnly Printer As New Printer
         ''' <summary>Where Print writes the pages; set from the initial settings.</summary>
         Public Shared SpoolFolder As String = "spool"
 
-        ''' <summary>"Prints" to the spool folder: one PNG a page under a folder named after the printer.</summary>
-        Public Sub Print(ByVal printerName As String)
-            Dim dir As String = Path.Combine(SpoolFolder, printerName)
+        ''' <summary>
+        ''' "Prints" to the spool folder: one PNG a page under a folder named after the printer, or
+        ''' 既定のプリンター when its name is blank. This machine has no print or status dialog to show.
+        ''' </summary>
+        Public Function Print(ByVal showPrintDialog As Boolean, ByVal showStatusDialog As Boolean) As Boolean
+            Dim dir As String = Path.Combine(SpoolFolder, If(Trim(Printer.PrinterName) = "", "既定のプリンター", Trim(Printer.PrinterName)))
             Directory.CreateDirectory(dir)
             Dim job As String = Now.ToString("yyyyMMddHHmmssfff")
             For n As Integer = 0 To Pages.Count - 1
@@ -277,7 +286,8 @@ Namespace DataDynamics.ActiveReports.Document
                     bmp.Save(Path.Combine(dir, job & "_" & (n + 1) & ".png"), ImageFormat.Png)
                 End Using
             Next
-        End Sub
+            Return True
+        End Function
     End Class
 
 End Namespace

@@ -48,6 +48,8 @@ Namespace cntFkeyPanel86
             mcntFPstrMsg = ""
             mcntFPintPbar(0) = 0
             mcntFPintPbar(1) = 0
+            cntsubFP_Disp(5)
+            cntsubFP_Disp(6)
         End Sub
 
         ''' <summary>1 shows the key buttons, 5 the message line, 6 the progress bar.</summary>

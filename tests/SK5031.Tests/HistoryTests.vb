@@ -100,21 +100,23 @@ Public Class HistoryTests
     End Sub
 
     <Fact>
-    Public Sub SecondInquiryAfterF1ShowsTheNewRows()
+    Public Sub SecondInquiryAfterF1ShowsTheNewRowsAndAnEmptyMessageLine()
         Dim log = Harness.Run(AddressOf SecondScenario)
-        Assert.Equal("20260210 前残 11|20260225 返品 4|6", log("second"))
+        Assert.Equal("20260210 前残 11|20260225 返品 4|6|", log("second"))
     End Sub
 
     Private Shared Sub SecondScenario()
         Dim s As New Script
         s.Wait(AddressOf Script.DialogUp, Sub() Script.Inquiry("10", "A-100", "2026/02/01", "2026/02/28"))
+        s.Wait(AddressOf Script.IsTop(Of FrmSK5031_履歴表示), Sub() Script.Key(gFrm履歴表示, Keys.F6))
         s.Wait(AddressOf Script.IsTop(Of FrmSK5031_履歴表示), Sub() Script.Key(gFrm履歴表示, Keys.F1))
         s.Wait(AddressOf Script.DialogUp, Sub() Script.Inquiry("10", "A-100", "2026/02/10", "2026/02/28"))
         s.Wait(AddressOf Script.IsTop(Of FrmSK5031_履歴表示),
                Sub()
                    Dim grid = Script.Grid()
                    Dim cell = Function(r As DataGridViewRow) r.Cells(0).Value & " " & r.Cells(1).Value & " " & r.Cells(12).Value
-                   Script.Log("second") = cell(grid.First) & "|" & cell(grid.Last) & "|" & grid.Count
+                   Script.Log("second") = cell(grid.First) & "|" & cell(grid.Last) & "|" & grid.Count & "|" &
+                       Script.Panel(gFrm履歴表示).Controls.OfType(Of Label).First().Text
                    Script.Key(gFrm履歴表示, Keys.F1)
                End Sub)
         s.Wait(AddressOf Script.DialogUp, Sub() Script.Key(gFrmプリント範囲, Keys.F1))

@@ -43,8 +43,9 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub F6PrintsThePagesToTheSpoolWithMessages()
-        Dim spool As String = Path.Combine(Harness.Dir, "spool", "既定のプリンター")
+    Public Sub F6PrintsThePagesToTheSettingsPrinterWithMessages()
+        Harness.WriteIni(Sub(ini) ini.Xmlプリンター = "テストプリンター")
+        Dim spool As String = Path.Combine(Harness.Dir, "spool", "テストプリンター")
         If Directory.Exists(spool) Then Directory.Delete(spool, True)
         Dim log = Harness.Run(AddressOf PrintScenario)
         Assert.Equal("印刷中です。しばらくお待ちください。|印刷が終了しました。", log("msgs"))

@@ -34,17 +34,16 @@ Public Class StartTests
     <Fact>
     Public Sub StartEndsWithMessageWhenSettingsOrDatabaseFail()
         File.WriteAllText(Harness.IniFile, "<broken")
-        Assert.Equal("プログラム開始できませんでした。強制終了いたします。", Harness.Run(AddressOf EndScenario)("msg"))
+        Assert.Equal("プログラム開始できませんでした。強制終了いたします。|False", Harness.Run(AddressOf EndScenario)("msg"))
         Harness.WriteIni(Sub(ini) ini.Xmlオラクル = "Host=localhost;Port=1;Username=postgres;Database=none;Timeout=2")
-        Assert.Equal("データベースに接続できませんでした。強制終了いたします。", Harness.Run(AddressOf EndScenario)("msg"))
+        Assert.Equal("データベースに接続できませんでした。強制終了いたします。|False", Harness.Run(AddressOf EndScenario)("msg"))
     End Sub
 
     Private Shared Sub EndScenario()
         Dim s As New Script
         s.Wait(Function() Script.MsgText() IsNot Nothing,
                Sub()
-                   Script.Log("msg") = Script.MsgText()
-                   Script.Log("dialog") = gFrmプリント範囲.Visible
+                   Script.Log("msg") = Script.MsgText() & "|" & gFrmプリント範囲.Visible
                    Throw New StopApp
                End Sub)
         s.Run()
