@@ -123,6 +123,7 @@ Public Class FrmSK5031_履歴表示
                 CntFP.Refresh()
                 gintPrintType = 1
                 frmPrint.ShowDialog()
+                frmPrint.Dispose()
                 frmPrint = Nothing
             Case Is = C_F即印刷
                 '即印刷メッセージ表示
@@ -137,6 +138,7 @@ Public Class FrmSK5031_履歴表示
                 CntFP.Refresh()
                 gintPrintType = 2
                 frmPrint.ShowDialog()
+                frmPrint.Dispose()
                 frmPrint = Nothing
 
                 '印刷済メッセージ表示
@@ -162,11 +164,14 @@ Public Class FrmSK5031_履歴表示
                 If lngRtn = 0 Then
                     gintPrintType = 3
                     frmPrint.ShowDialog()
+                    frmPrint.Dispose()
                     frmPrint = Nothing
                 End If
-                'ＰＤＦ処理済メッセージ表示
+                'ＰＤＦ処理済メッセージ表示（書き出さなかった時は処理中メッセージを消す）
                 With gobjCommDB
-                    If .FncGET_MSG(29, 29) = True Then
+                    If lngRtn <> 0 Then
+                        CntFP.mcntFPstrMsg = ""
+                    ElseIf .FncGET_MSG(29, 29) = True Then
                         CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -194,7 +199,7 @@ Public Class FrmSK5031_履歴表示
         'ファイル名
         gobjCommDB.mstrCSV_Write_Name = Replace(Replace(gHeaderTitle, "　", ""), " ", "") & "_" & gstrPGMID & ".PDF"
         'フィルタ
-        gobjCommDB.mstrCSV_Write_Filter = "PDFファイル(-.pdf)|-.PDF"
+        gobjCommDB.mstrCSV_Write_Filter = "PDFファイル(*.pdf)|*.PDF"
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
 
         'ダイアログボックスコール

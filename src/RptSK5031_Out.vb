@@ -688,7 +688,7 @@ Public Class RptSK5031_Out
                 End Select
             End With
             i = i + 1
-        Loop While i <= 20
+        Loop While i <= 23
 
     End Sub
 

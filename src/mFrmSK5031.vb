@@ -2287,7 +2287,7 @@ Public Class mFrmSK5031
                 End If
             End If
             '仕入先
-            If gudt項目Data(7).mintFlag = 1 Then               '                               '1:ユーザー入力
+            If gudt項目Data(7).mintFlag <> 0 Then
                 If gudt項目Data(7).mintFlag = 10 Or gudt項目Data(7).mintFlag = 11 Then '
                     sub仕入先_範囲_To_集計()
                 Else                '                                '1:ユーザー入力
@@ -2305,7 +2305,7 @@ Public Class mFrmSK5031
                 End If
             End If
             'メーカー
-            If gudt項目Data(8).mintFlag = 1 Then
+            If gudt項目Data(8).mintFlag <> 0 Then
                 If gudt項目Data(8).mintFlag = 10 Or gudt項目Data(8).mintFlag = 11 Then '
                     subメーカー_範囲_To_集計()
                 Else                '                                '1:ユーザー入力
@@ -2457,7 +2457,7 @@ Public Class mFrmSK5031
                 End If
             End If
             'シーズン
-            If gudt項目Data(19).mintFlag = 1 Then               '                               '1:ユーザー入力
+            If gudt項目Data(19).mintFlag <> 0 Then
                 If gudt項目Data(19).mintFlag = 10 Or gudt項目Data(19).mintFlag = 11 Then '
                     sub季節_範囲_To_集計()
                 Else                '                                '1:ユーザー入力

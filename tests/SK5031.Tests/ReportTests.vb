@@ -73,9 +73,9 @@ Public Class ReportTests
         Dim pdf As String = Path.Combine(Path.GetTempPath(), "sk5031_test.pdf")
         If File.Exists(pdf) Then File.Delete(pdf)
         Dim log = Harness.Run(AddressOf PdfScenario)
-        Dim done As String = "ＰＤＦを書き出し中です。しばらくお待ちください。|{0}|ＰＤＦの書き出しが終了しました。"
-        Assert.Equal(String.Join("|", String.Format(done, "ＰＤＦの書き出しを中止しました。"), String.Format(done, "ファイルの拡張子が正しくありません。"),
-                                 String.Format(done, "ＰＤＦの書き出しが終了しました。")), log("msgs"))
+        Dim busy As String = "ＰＤＦを書き出し中です。しばらくお待ちください。|"
+        Assert.Equal(busy & "ＰＤＦの書き出しを中止しました。|" & busy & "ファイルの拡張子が正しくありません。|" & busy &
+                     "ＰＤＦの書き出しが終了しました。|ＰＤＦの書き出しが終了しました。", log("msgs"))
         Dim bytes = File.ReadAllBytes(pdf)
         Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(bytes, 0, 4))
         Assert.Single(Text.RegularExpressions.Regex.Matches(Text.Encoding.ASCII.GetString(bytes), "/Type\s*/Page\b"))
@@ -97,7 +97,7 @@ Public Class ReportTests
                           s.Wait(AddressOf Script.IsTop(Of FrmSK5031_履歴表示), Sub() Script.Key(gFrm履歴表示, Keys.F7))
                           s.Wait(AddressOf Script.IsFileDialog, Sub() Script.SaveAs(name))
                       Next
-                      s.Wait(Function() Script.IsTop(Of FrmSK5031_履歴表示)() AndAlso msgs.Count >= 9, Sub() Script.Log("msgs") = String.Join("|", msgs))
+                      s.Wait(Function() Script.IsTop(Of FrmSK5031_履歴表示)() AndAlso msgs.Count >= 7, Sub() Script.Log("msgs") = String.Join("|", msgs))
                   End Sub)
     End Sub
 End Class
