@@ -1,6 +1,6 @@
 Imports System.Data.OracleClient
-Imports cntFkeyPanel
-Imports cntHaedPanel
+Imports cntFkeyPanel86
+Imports cntHaedPanel86
 Imports clsCommDB
 Imports clsTENPO
 Imports clsBUMON
