@@ -29,7 +29,7 @@ Public Class FrmSK5031_履歴表示
     Const C_F担当 As Integer = 13
     Const C_F設定 As Integer = 17
 
-    Private Sub FrmSK5031_履歴_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
+    Private Sub FrmSK5031_履歴表示_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
         CntHP.mcntHP_Disp()
         'ファンクション初期設定
         CntFP.mcntFPintF_FUNC(0) = True
@@ -97,7 +97,7 @@ Public Class FrmSK5031_履歴表示
     ''' Key codes 112 to 123 are F1 to F12; subtracting 111 gives keys 1 to 12, so F5 (116) becomes
     ''' 5.
     ''' </summary>
-    Private Sub FrmSK5031_設定_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub FrmSK5031_履歴表示_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         'ファンクションキー使用可チェック
         'ファンクションキー使用可の場合、該当処理へ遷移(Key入力イベント)
         If (CType(e.KeyCode, System.Int32) >= 112) And (CType(e.KeyCode, System.Int32) <= 123) Then
@@ -184,7 +184,7 @@ Public Class FrmSK5031_履歴表示
 
     End Sub
 
-    Private Sub Label10_Click(sender As System.Object, e As System.EventArgs) Handles lblHCOLO.Click
+    Private Sub lblHCOLO_Click(sender As System.Object, e As System.EventArgs) Handles lblHCOLO.Click
 
     End Sub
 

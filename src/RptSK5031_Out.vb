@@ -45,7 +45,7 @@ Public Class RptSK5031_Out
     ''' FetchData writes for each row are registered, then the progress bar is reset to zero out of
     ''' mintDitailMax.
     ''' </summary>
-    Private Sub RptSK5031_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
+    Private Sub RptSK5031_Out_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
 
         Call sub検索条件設定処理()
 

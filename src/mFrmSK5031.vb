@@ -186,7 +186,7 @@ Public Class mFrmSK5031
         gintIni端末 = gobjCommDB.Xml初期設定.Xml端末
         gstrIni端末名称 = gobjCommDB.Xml初期設定.Xml端末名称
         glngIni担当者 = gobjCommDB.Xml初期設定.Xml担当者
-        gintInt複数起動 = gobjCommDB.Xml初期設定.Xml複数起動
+        gintIni複数起動 = gobjCommDB.Xml初期設定.Xml複数起動
         gstrIniオラクル = gobjCommDB.Xml初期設定.Xmlオラクル
         gstrIniCSV_READ_PATH = gobjCommDB.Xml初期設定.XmlCSV_READ_PATH
         gstrIniCSV_READ_PATHLast = gobjCommDB.Xml初期設定.XmlCSV_READ_PATHLast
@@ -282,7 +282,7 @@ Public Class mFrmSK5031
     ''' This form is only a host. The real screen is gFrmプリント範囲, which is wired up and shown modally
     ''' here. When that dialog closes, this form closes too.
     ''' </summary>
-    Private Sub FrmSK5031_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub mFrmSK5031_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         With gFrmプリント範囲
 
             ' All handlers are attached before the dialog is shown, because its events call back

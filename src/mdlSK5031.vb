@@ -61,7 +61,7 @@ Public Module mdlSK5031
     Public gcolFＣＳＶ As Color = Color.Black
 
     '初期設定
-    Public gintIni会社, gintIni店舗, gintIni端末, gintInt複数起動, gintIniCSV_READ_Last, gintIniCSV_WRITE_Last As Integer
+    Public gintIni会社, gintIni店舗, gintIni端末, gintIni複数起動, gintIniCSV_READ_Last, gintIniCSV_WRITE_Last As Integer
     Public gintIni端末Level, gintIni担当Level, gintIniメンテMode, gintIniSuperPassWord, gintIniPrintNo As Integer
     Public gintIni検索, gintIni処理店舗, gintIni週開始曜日, gintIni下代表示 As Integer
     Public glngIni担当者 As Long
