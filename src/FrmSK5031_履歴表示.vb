@@ -22,10 +22,6 @@ Public Class FrmSK5031_履歴表示
     Const C_FＰＤＦ As Integer = 7
     Const C_FＣＳＶ As Integer = 8
     Const C_F実行 As Integer = 12
-    ''' <summary>
-    ''' Also used in Shown as the row count above which the grid is widened, so changing it moves
-    ''' that threshold too.
-    ''' </summary>
     Const C_F担当 As Integer = 13
     Const C_F設定 As Integer = 17
 
@@ -83,7 +79,7 @@ Public Class FrmSK5031_履歴表示
         Me.dgvRireki.DataSource = gdtbMain
 
         ' More than 13 rows gives width 791; 13 or fewer gives 773, so 14 rows gives 791.
-        If gdtbMain.Rows.Count > C_F担当 Then
+        If gdtbMain.Rows.Count > 13 Then
             Me.dgvRireki.Width = 791
         Else
             Me.dgvRireki.Width = 773
@@ -94,14 +90,13 @@ Public Class FrmSK5031_履歴表示
     End Sub
 
     ''' <summary>
-    ''' Key codes 112 to 123 are F1 to F12; subtracting 111 gives keys 1 to 12, so F5 (116) becomes
-    ''' 5.
+    ''' F1 to F12 go to the panel as keys 1 to 12.
     ''' </summary>
     Private Sub FrmSK5031_履歴表示_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         'ファンクションキー使用可チェック
         'ファンクションキー使用可の場合、該当処理へ遷移(Key入力イベント)
-        If (CType(e.KeyCode, System.Int32) >= 112) And (CType(e.KeyCode, System.Int32) <= 123) Then
-            CntFP.cntFkey_Down_Chk(CType(e.KeyCode - 111, System.Int32))
+        If e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F12 Then
+            CntFP.cntFkey_Down_Chk(e.KeyCode - Keys.F1 + 1)
         End If
     End Sub
 
@@ -118,7 +113,7 @@ Public Class FrmSK5031_履歴表示
             Case Is = C_F印刷
                 ' Clears the footer so an earlier status message is not shown with the preview.
                 CntFP.mcntFPstrMsg = ""
-                CntFP.cntsubFP_Disp(C_F印刷)
+                CntFP.cntsubFP_Disp(5)
                 ' Refresh repaints the footer before the modal dialog blocks this form.
                 CntFP.Refresh()
                 gintPrintType = 1
@@ -134,7 +129,7 @@ Public Class FrmSK5031_履歴表示
                         CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
-                CntFP.cntsubFP_Disp(C_F印刷)
+                CntFP.cntsubFP_Disp(5)
                 CntFP.Refresh()
                 gintPrintType = 2
                 frmPrint.ShowDialog()
@@ -147,7 +142,7 @@ Public Class FrmSK5031_履歴表示
                         CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
-                CntFP.cntsubFP_Disp(C_F印刷)
+                CntFP.cntsubFP_Disp(5)
                 CntFP.Refresh()
             Case Is = C_FＰＤＦ
                 'ＰＤＦ処理中メッセージ表示
@@ -156,7 +151,7 @@ Public Class FrmSK5031_履歴表示
                         CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
-                CntFP.cntsubFP_Disp(C_F印刷)
+                CntFP.cntsubFP_Disp(5)
                 CntFP.Refresh()
                 'データエクスポート処理
                 lngRtn = subPDFFile_Out()
@@ -175,7 +170,7 @@ Public Class FrmSK5031_履歴表示
                         CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
-                CntFP.cntsubFP_Disp(C_F印刷)
+                CntFP.cntsubFP_Disp(5)
                 CntFP.Refresh()
         End Select
     End Sub
@@ -221,27 +216,27 @@ Public Class FrmSK5031_履歴表示
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
-                gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+                gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
             Case 1
                 With gobjCommDB
                     If .FncGET_MSG(21, 21) = True Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
-                    gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+                    gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
                 End With
             Case 2
                 With gobjCommDB
                     If .FncGET_MSG(23, 23) = True Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
-                    gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+                    gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
                 End With
             Case Else
                 With gobjCommDB
                     If .FncGET_MSG(20, 20) = True Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
-                    gFrmプリント範囲.CntFP.cntsubFP_Disp(C_F印刷)
+                    gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
                 End With
         End Select
 

@@ -25,8 +25,8 @@ Public Class FrmSK5031_設定
     End Sub
 
     Private Sub FrmSK5031_設定_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If (CType(e.KeyCode, System.Int32) >= 112) And (CType(e.KeyCode, System.Int32) <= 123) Then
-            CntFP.cntFkey_Down_Chk(CType(e.KeyCode - 111, System.Int32))
+        If e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F12 Then
+            CntFP.cntFkey_Down_Chk(e.KeyCode - Keys.F1 + 1)
         End If
     End Sub
 
