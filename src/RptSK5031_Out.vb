@@ -102,17 +102,6 @@ Public Class RptSK5031_Out
     Private Sub RptSK5031_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
 
-        Dim MaxSCol As Integer = gdtbMain.Columns.Count
-        Dim strRank() As Object = New Object(0) {}
-        Dim v As Object()
-        Dim u As Object()
-        Dim mintRowcnt As Integer
-
-        v = New Object(0) {}
-        u = New Object(0) {}
-
-        mintRowcnt = 0
-
         ' mintI is the next row index, and once it passes the last index the report ends. An empty
         ' gdtbMain sets EOF on the first call, so no detail row prints.
         If mintI > mintDitailMax - 1 Then

@@ -555,7 +555,6 @@ Public Class mFrmSK5031
     ''' </summary>
     Private Sub subXml_to_項目Data()
         Dim strNote() As String
-        Dim i As Integer
         '処理項目名称一覧テーブル(項目）に画面定義をコピーする
 
         '項目（帳票項目）個別定義（条件項目のみ）
@@ -836,13 +835,6 @@ Public Class mFrmSK5031
         ' for the chosen store, period, brand, style, colour and size into gdtbMain. It then sorts
         ' them and works out the running stock. mdecRec_Cnt ends as the row count, or 0 after a
         ' cancel.
-        Dim i As Integer           'レコードポインターセット
-        Dim j As Integer           'レコードポインターセット
-        Dim lngRow As Long          'データテーブルローカル変数
-        Dim lngCntO As Long         'データテーブルローカル変数
-        Dim decW_kosu As Decimal
-        Dim decGoukei_w_keep As Decimal
-        Dim intWhere As Integer
 
         Dim intTenpo As Integer
         Dim lngFUDEC_DateFrom As Integer
@@ -1527,7 +1519,6 @@ Public Class mFrmSK5031
         ' get names without a query per row. It runs once at Load, and a second call would throw
         ' because the columns already exist. Names changed in the master after start-up are not
         ' seen.
-        Dim strWhere As String = ""
         Dim ColumnsD(0) As DataColumn              'キーの定義
         ColumnsD(0) = gdtbTenpo.Columns.Add("CD", GetType(Int32))
         gdtbTenpo.PrimaryKey = ColumnsD
@@ -1574,7 +1565,6 @@ Public Class mFrmSK5031
 
     Private Sub subGetSiireNM()
         ' Same caching rule as the store names, for suppliers.
-        Dim strWhere As String = ""
         Dim ColumnsD(0) As DataColumn              'キーの定義
         ColumnsD(0) = gdtbSiire.Columns.Add("CD", GetType(Int32))
         gdtbSiire.PrimaryKey = ColumnsD
@@ -1618,9 +1608,7 @@ Public Class mFrmSK5031
     '***************************************************************************
 
     Private Sub subGetColorNM()
-        Dim enmrw_Color As DataTableReader       '色
 
-        Dim strWhere As String = ""
         Dim ColumnsD(0) As DataColumn              'キーの定義
         ColumnsD(0) = gdtbColor.Columns.Add("CD", GetType(Int32))
         gdtbColor.PrimaryKey = ColumnsD
@@ -1665,10 +1653,8 @@ Public Class mFrmSK5031
     '***************************************************************************
 
     Private Sub subGetsizeNM()
-        Dim enmrw_size As DataTableReader       'サイズ
 
 
-        Dim strWhere As String = ""
         Dim ColumnsD(0) As DataColumn              'キーの定義
         ColumnsD(0) = gdtbSize.Columns.Add("CD", GetType(Int32))
         gdtbSize.PrimaryKey = ColumnsD
@@ -1715,7 +1701,6 @@ Public Class mFrmSK5031
     Private Sub subdtbData_To_dtbMain_Syori(ByVal [Type] As Integer)
         Dim drow As DataRow       'データテーブルローカル変数
         Dim i As Integer           'レコードポインターセット
-        Dim j As Integer           'レコードポインターセット
         Dim intLoopMAX As Integer
 
         Select Case [Type]
@@ -1787,9 +1772,6 @@ Public Class mFrmSK5031
     ''' </summary>
     Private Sub subRowData_Syori_new0()
         Dim drwN As DataRow
-        Dim intTYpe As Integer
-        Dim intRound As Integer
-        Dim decVal As Decimal
 
         drwN = gdtbMain.NewRow() '新しい行を取得
 
@@ -1809,8 +1791,6 @@ Public Class mFrmSK5031
     ''' </summary>
     Private Sub subRowData_Syori(ByVal intTYpe As Integer, ByVal dROW As DataRow)
         Dim drwN As DataRow
-        Dim intRound As Integer
-        Dim decVal As Decimal
 
         drwN = gdtbMain.NewRow() '新しい行を取得
         'set！！！  共通項目
@@ -2111,9 +2091,6 @@ Public Class mFrmSK5031
     Private Sub gFrmプリント範囲_Out(ByVal e As Integer)
         ' Handles the range dialog's function keys: 17 opens the settings form, 1 ends, and 12
         ' runs the inquiry. The radio flags are reset on every key.
-        Dim objRptPrint As mFrmRptPrint
-
-        objRptPrint = New mFrmRptPrint
         Dim objFrm設定 As FrmSK5031_設定
 
         With gFrmプリント範囲
