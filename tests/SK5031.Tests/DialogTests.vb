@@ -1,5 +1,5 @@
 
-''' <summary>Jobs 2, 8, 9 and 11 on the range dialog: layout, product lookup, 中止, 担当者 and 終了.</summary>
+''' <summary>The range dialog: layout, product lookup, 中止, 担当者 and 終了.</summary>
 Public Class DialogTests
     Public Sub New()
         Harness.LoadDb()

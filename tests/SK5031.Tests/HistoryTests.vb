@@ -1,4 +1,4 @@
-''' <summary>Jobs 3 and 7: F12 checks, the style history and its screen, no rows, cancel, a second inquiry.</summary>
+''' <summary>F12 checks, the style history and its screen, no rows, cancel, a second inquiry.</summary>
 Public Class HistoryTests
     Public Sub New()
         Harness.LoadDb()

@@ -1,5 +1,5 @@
 
-''' <summary>Jobs 4 to 6 on the history screen: F5 preview, F6 print, F7 PDF (and its cancel).</summary>
+''' <summary>The history screen's report keys: F5 preview, F6 print, F7 PDF (and its cancel).</summary>
 Public Class ReportTests
     Public Sub New()
         Harness.LoadDb()

@@ -1,5 +1,5 @@
 
-''' <summary>Jobs 10 and 12: Shift+F5 設定 and the free selection of stores.</summary>
+''' <summary>Shift+F5 設定 and the free selection of stores.</summary>
 Public Class SettingsTests
     Public Sub New()
         Harness.LoadDb()

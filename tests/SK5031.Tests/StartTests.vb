@@ -1,5 +1,5 @@
 
-''' <summary>Job 1: the start (settings, DB, caches, screen definition, range dialog) and its error path.</summary>
+''' <summary>The start (settings, DB, caches, screen definition, range dialog) and its error path.</summary>
 Public Class StartTests
     Public Sub New()
         Harness.LoadDb()
