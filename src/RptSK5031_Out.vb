@@ -16,7 +16,7 @@ Public Class RptSK5031_Out
     ''' Detail-row counter for alternate shading. It is reset to 0 in DataInitialize and at every
     ''' group header.
     ''' </summary>
-    Dim i As Integer = 1
+    Dim mintDetailCnt As Integer = 1
     Dim mintGyo As Integer
     Dim mintDataMax As Integer
     ''' <summary>
@@ -76,7 +76,7 @@ Public Class RptSK5031_Out
 
         'フィールドの初期化
 
-        i = 0
+        mintDetailCnt = 0
         mintPage = 0
         mintGyo = 0
         mbln1LinePrint = True
@@ -165,19 +165,19 @@ Public Class RptSK5031_Out
         ' row.
         Me.Detail.AddBookmark("日付:" & lblDate_a.Text & "\区分:" & lblKubnNm.Text & "\店舗:" & lblTenpo.Text)
 
-        ' Even counts are shaded. Because GrpHead_Format resets i to 0, the first row under each
-        ' group header is always shaded and the rest alternate.
-        If i Mod 2 = 0 Then
+        ' Even counts are shaded. Because GrpHead_Format resets mintDetailCnt to 0, the first row
+        ' under each group header is always shaded and the rest alternate.
+        If mintDetailCnt Mod 2 = 0 Then
             Detail.BackColor = Color.Gainsboro
         Else
             Detail.BackColor = Color.Empty
         End If
-        i += 1
+        mintDetailCnt += 1
     End Sub
 
     Private Sub GrpHead_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GrpHead.Format
         ' Restarts the shading count so each group begins with a shaded row.
-        i = 0
+        mintDetailCnt = 0
     End Sub
 
 
